@@ -5,7 +5,7 @@ Friend Class AboutForm
     Private Sub AboutForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Always on top
-        If My.Forms.MainForm.Preferences.Settings.AlwaysOnTop Then
+        If My.Forms.MainForm.Settings.CurrentSettings.AlwaysOnTop Then
             Me.TopMost = True
         End If
 

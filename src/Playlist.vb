@@ -293,7 +293,7 @@ Public Class Playlist
             Case Advance.Next
                 ' Random picks apply only until Shuffle has run; after that, Next walks the
                 ' shuffled order.
-                If (My.Forms.MainForm.Settings.Slideshow.Sequential = False AndAlso isShuffled = False) Then
+                If (My.Forms.MainForm.Settings.CurrentSettings.Sequential = False AndAlso isShuffled = False) Then
                     CurrentIndex = AppUtils.NextRandom(0, Files.Count - 1)
                 Else
                     CurrentIndex += 1

@@ -40,6 +40,8 @@ Public Class SettingsManager
         Public PlaySounds As Boolean
         Public MaxRecentItems As Integer
         Public LaunchMinimized As Boolean
+        Public AlwaysOnTop As Boolean
+        Public Sequential As Boolean
 
     End Class
 
@@ -71,6 +73,8 @@ Public Class SettingsManager
             .PlaySounds = True
             .MaxRecentItems = 10
             .LaunchMinimized = False
+            .AlwaysOnTop = False
+            .Sequential = True
         End With
 
         'Make defaults the current values
@@ -94,6 +98,8 @@ Public Class SettingsManager
             .PlaySounds = DefaultSettings.PlaySounds
             .MaxRecentItems = DefaultSettings.MaxRecentItems
             .LaunchMinimized = DefaultSettings.LaunchMinimized
+            .AlwaysOnTop = DefaultSettings.AlwaysOnTop
+            .Sequential = DefaultSettings.Sequential
         End With
     End Sub
 
@@ -126,6 +132,8 @@ Public Class SettingsManager
                 .Fullscreen = ReadValue(StringTable.DecodedString134(), DefaultSettings.Fullscreen, True)
                 .PlaySounds = ReadValue(StringTable.DecodedString135(), DefaultSettings.PlaySounds, True)
                 .MaxRecentItems = ReadValue(StringTable.DecodedString137(), DefaultSettings.MaxRecentItems, False)
+                .AlwaysOnTop = ReadValue("AlwaysOnTop", DefaultSettings.AlwaysOnTop, True)
+                .Sequential = ReadValue("Sequential", DefaultSettings.Sequential, True)
 
                 If Debugger.IsAttached Then
                     .CheckForUpdates = False
@@ -161,6 +169,8 @@ Public Class SettingsManager
                 Dim fullscreenValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), StringTable.DecodedString134(), StringTable.DecodedString10(), False)
                 Dim soundsValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), StringTable.DecodedString135(), StringTable.DecodedString10(), False)
                 Dim recentValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), StringTable.DecodedString137(), StringTable.DecodedString10(), False)
+                Dim alwaysOnTopValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), "AlwaysOnTop", StringTable.DecodedString10(), False)
+                Dim sequentialValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), "Sequential", StringTable.DecodedString10(), False)
 
                 ' IniFile.ReadValue was given DecodedString10 as its default, so that value means
                 ' the key was absent. Other strings are converted implicitly on assignment, and
@@ -223,6 +233,12 @@ Public Class SettingsManager
                 End If
                 If recentValue <> StringTable.DecodedString10() Then
                     .MaxRecentItems = recentValue
+                End If
+                If alwaysOnTopValue <> StringTable.DecodedString10() Then
+                    .AlwaysOnTop = alwaysOnTopValue
+                End If
+                If sequentialValue <> StringTable.DecodedString10() Then
+                    .Sequential = sequentialValue
                 End If
 
                 ' Runs again because values taken from the INI file have not been checked yet.
@@ -302,6 +318,8 @@ Public Class SettingsManager
             WriteValue(StringTable.DecodedString134(), CurrentSettings.Fullscreen, DefaultSettings.Fullscreen)
             WriteValue(StringTable.DecodedString135(), CurrentSettings.PlaySounds, DefaultSettings.PlaySounds)
             WriteValue(StringTable.DecodedString137(), CurrentSettings.MaxRecentItems, DefaultSettings.MaxRecentItems)
+            WriteValue("AlwaysOnTop", CurrentSettings.AlwaysOnTop, DefaultSettings.AlwaysOnTop)
+            WriteValue("Sequential", CurrentSettings.Sequential, DefaultSettings.Sequential)
 
             WriteToFile()
         Catch ex As Exception
