@@ -6,12 +6,22 @@ Public Class MainForm
     ''' <summary>Set to stop a folder scan that is under way.</summary>
     Public StopRequested As Boolean
 
+    ''' <summary>The pictures that the window lists and shows.</summary>
+    Public Pictures As New Playlist
+
+    ''' <summary>True while ShowPlaylist fills the list, so that its selection is not taken as a choice.</summary>
+    Private showingPlaylist As Boolean
+
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AppUtils.OwnerForm = Me
-        Me.Text = AppUtils.GetTitle()
         Settings.Load()
         GalleryStore.Load()
         ApplySettings()
+        If AppUtils.DirectoryExists(Settings.CurrentSettings.PicturesFolder) Then
+            OpenFolder(Settings.CurrentSettings.PicturesFolder)
+        Else
+            ShowPlaylist()
+        End If
     End Sub
 
     ''' <summary>Places the window and sets its options from the current settings.</summary>
@@ -24,12 +34,128 @@ Public Class MainForm
                 Me.Height = .Height
             End If
             Me.TopMost = .AlwaysOnTop
+            SequentialMenuItem.Checked = .Sequential
         End With
     End Sub
 
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Settings.Save()
         GalleryStore.Save()
+    End Sub
+
+    ''' <summary>Adds a folder's pictures to the playlist and makes it the pictures folder.</summary>
+    Friend Sub OpenFolder(ByVal folder As String)
+        StopRequested = False
+        Pictures.AddFolder(folder, IncludeSubfoldersMenuItem.Checked)
+        Settings.CurrentSettings.PicturesFolder = folder
+        ShowPlaylist()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the playlist's state: its list with the current item selected, that picture and the
+    ''' title. With nothing current, the first picture becomes current.
+    ''' </summary>
+    Friend Sub ShowPlaylist()
+        If Pictures.CurrentIndex = -1 AndAlso Pictures.Count > 0 Then Pictures.First()
+        showingPlaylist = True
+        PictureList.Items.Clear()
+        PictureList.Items.AddRange(Pictures.Files.ToArray())
+        If Pictures.CurrentIndex < Pictures.Count Then PictureList.SelectedIndex = Pictures.CurrentIndex
+        showingPlaylist = False
+        ShowCurrent()
+    End Sub
+
+    Private Sub ShowCurrent()
+        Dim current As String = Pictures.Current()
+        Dim oldImage As Image = PictureView.Image
+        PictureView.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Me.Text = AppUtils.GetTitle()
+        If current <> "" Then
+            Me.Text = AppUtils.GetTitle() & " - " & AppUtils.GetFileNameOnly(current)
+            Try
+                ' Read through memory, so that the file stays unlocked and can be deleted.
+                PictureView.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(current)))
+            Catch ex As Exception
+            End Try
+        End If
+    End Sub
+
+    Private Sub PictureList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureList.SelectedIndexChanged
+        If showingPlaylist Then Exit Sub
+        Pictures.CurrentIndex = PictureList.SelectedIndex
+        ShowCurrent()
+    End Sub
+
+    Private Sub OpenFolderMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenFolderMenuItem.Click
+        Using dialog As New FolderBrowserDialog
+            dialog.SelectedPath = Settings.CurrentSettings.PicturesFolder
+            If dialog.ShowDialog(Me) = DialogResult.OK Then OpenFolder(dialog.SelectedPath)
+        End Using
+    End Sub
+
+    Private Sub Rescan()
+        StopRequested = False
+        Pictures.Rescan()
+        ShowPlaylist()
+    End Sub
+
+    Private Sub RescanMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RescanMenuItem.Click
+        Rescan()
+    End Sub
+
+    Private Sub StopMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StopMenuItem.Click
+        StopRequested = True
+    End Sub
+
+    Private Sub DeletePictureMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeletePictureMenuItem.Click
+        Dim current As String = Pictures.Current()
+        If AppUtils.DeleteFile(current) Then Pictures.Remove(current, True)
+        ShowPlaylist()
+    End Sub
+
+    Private Sub ExitMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
+        Me.Close()
+    End Sub
+
+    Private Sub MoveTo(ByVal direction As Playlist.Advance)
+        Pictures.Move(direction)
+        ShowPlaylist()
+    End Sub
+
+    Private Sub FirstMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FirstMenuItem.Click
+        MoveTo(Playlist.Advance.First)
+    End Sub
+
+    Private Sub PreviousMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreviousMenuItem.Click
+        MoveTo(Playlist.Advance.Previous)
+    End Sub
+
+    Private Sub NextMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextMenuItem.Click
+        MoveTo(Playlist.Advance.Next)
+    End Sub
+
+    Private Sub LastMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LastMenuItem.Click
+        MoveTo(Playlist.Advance.Last)
+    End Sub
+
+    Private Sub SortMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SortMenuItem.Click
+        Pictures.Sort()
+        ShowPlaylist()
+    End Sub
+
+    Private Sub ShuffleMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShuffleMenuItem.Click
+        Pictures.Shuffle()
+        ShowPlaylist()
+    End Sub
+
+    Private Sub FilterMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterMenuItem.Click
+        Pictures.Filter = InputBox("Comma-separated filter:", AppUtils.GetTitle(), Pictures.Filter)
+        Rescan()
+    End Sub
+
+    Private Sub SequentialMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SequentialMenuItem.CheckedChanged
+        Settings.CurrentSettings.Sequential = SequentialMenuItem.Checked
     End Sub
 
 End Class
