@@ -36,6 +36,12 @@ Partial Class MainForm
         Me.ShuffleMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FilterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SequentialMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GalleryMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GalleryComboBox = New System.Windows.Forms.ToolStripComboBox()
+        Me.NewGalleryMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RenameGalleryMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DeleteGalleryMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AddPictureMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PictureList = New System.Windows.Forms.ListBox()
         Me.PictureView = New System.Windows.Forms.PictureBox()
         Me.MainMenu.SuspendLayout()
@@ -44,7 +50,7 @@ Partial Class MainForm
         '
         'MainMenu
         '
-        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ViewMenu})
+        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ViewMenu, Me.GalleryMenu})
         Me.MainMenu.Name = "MainMenu"
         '
         'FileMenu
@@ -131,6 +137,38 @@ Partial Class MainForm
         Me.SequentialMenuItem.Name = "SequentialMenuItem"
         Me.SequentialMenuItem.Text = "Se&quential"
         '
+        'GalleryMenu
+        '
+        Me.GalleryMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GalleryComboBox, Me.NewGalleryMenuItem, Me.RenameGalleryMenuItem, Me.DeleteGalleryMenuItem, Me.AddPictureMenuItem})
+        Me.GalleryMenu.Name = "GalleryMenu"
+        Me.GalleryMenu.Text = "&Gallery"
+        '
+        'GalleryComboBox
+        '
+        Me.GalleryComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.GalleryComboBox.Name = "GalleryComboBox"
+        Me.GalleryComboBox.Size = New System.Drawing.Size(160, 21)
+        '
+        'NewGalleryMenuItem
+        '
+        Me.NewGalleryMenuItem.Name = "NewGalleryMenuItem"
+        Me.NewGalleryMenuItem.Text = "&New Gallery..."
+        '
+        'RenameGalleryMenuItem
+        '
+        Me.RenameGalleryMenuItem.Name = "RenameGalleryMenuItem"
+        Me.RenameGalleryMenuItem.Text = "&Rename Gallery..."
+        '
+        'DeleteGalleryMenuItem
+        '
+        Me.DeleteGalleryMenuItem.Name = "DeleteGalleryMenuItem"
+        Me.DeleteGalleryMenuItem.Text = "&Delete Gallery"
+        '
+        'AddPictureMenuItem
+        '
+        Me.AddPictureMenuItem.Name = "AddPictureMenuItem"
+        Me.AddPictureMenuItem.Text = "&Add Picture"
+        '
         'PictureList
         '
         Me.PictureList.Dock = System.Windows.Forms.DockStyle.Left
@@ -182,6 +220,12 @@ Partial Class MainForm
     Friend WithEvents ShuffleMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FilterMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SequentialMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GalleryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GalleryComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents NewGalleryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RenameGalleryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteGalleryMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddPictureMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PictureList As System.Windows.Forms.ListBox
     Friend WithEvents PictureView As System.Windows.Forms.PictureBox
 

@@ -9,13 +9,17 @@ Public Class MainForm
     ''' <summary>The pictures that the window lists and shows.</summary>
     Public Pictures As New Playlist
 
-    ''' <summary>True while ShowPlaylist fills the list, so that its selection is not taken as a choice.</summary>
-    Private showingPlaylist As Boolean
+    ''' <summary>The gallery chosen in the Gallery menu, or Nothing.</summary>
+    Private currentGallery As GalleryStore.Gallery
+
+    ''' <summary>True while the lists are filled, so that their selection is not taken as a choice.</summary>
+    Private updatingLists As Boolean
 
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AppUtils.OwnerForm = Me
         Settings.Load()
         GalleryStore.Load()
+        ShowGalleries()
         ApplySettings()
         If AppUtils.DirectoryExists(Settings.CurrentSettings.PicturesFolder) Then
             OpenFolder(Settings.CurrentSettings.PicturesFolder)
@@ -57,11 +61,11 @@ Public Class MainForm
     ''' </summary>
     Friend Sub ShowPlaylist()
         If Pictures.CurrentIndex = -1 AndAlso Pictures.Count > 0 Then Pictures.First()
-        showingPlaylist = True
+        updatingLists = True
         PictureList.Items.Clear()
         PictureList.Items.AddRange(Pictures.Files.ToArray())
         If Pictures.CurrentIndex < Pictures.Count Then PictureList.SelectedIndex = Pictures.CurrentIndex
-        showingPlaylist = False
+        updatingLists = False
         ShowCurrent()
     End Sub
 
@@ -82,7 +86,7 @@ Public Class MainForm
     End Sub
 
     Private Sub PictureList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureList.SelectedIndexChanged
-        If showingPlaylist Then Exit Sub
+        If updatingLists Then Exit Sub
         Pictures.CurrentIndex = PictureList.SelectedIndex
         ShowCurrent()
     End Sub
@@ -156,6 +160,61 @@ Public Class MainForm
 
     Private Sub SequentialMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SequentialMenuItem.CheckedChanged
         Settings.CurrentSettings.Sequential = SequentialMenuItem.Checked
+    End Sub
+
+    ''' <summary>Lists the galleries in the Gallery menu, with the current one selected.</summary>
+    Private Sub ShowGalleries()
+        updatingLists = True
+        GalleryComboBox.Items.Clear()
+        For Each gallery As GalleryStore.Gallery In GalleryStore.Galleries
+            GalleryComboBox.Items.Add(gallery.GetDisplayName())
+        Next
+        GalleryComboBox.SelectedIndex = GalleryStore.Galleries.IndexOf(currentGallery)
+        updatingLists = False
+    End Sub
+
+    ''' <summary>Makes the chosen gallery current and shows its enabled pages as the playlist.</summary>
+    Private Sub GalleryComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GalleryComboBox.SelectedIndexChanged
+        If updatingLists OrElse GalleryComboBox.SelectedIndex < 0 Then Exit Sub
+        currentGallery = GalleryStore.Galleries(GalleryComboBox.SelectedIndex)
+        Pictures.Clear()
+        For Each page As GalleryStore.Gallery.Page In currentGallery.Pages
+            If page.Enabled Then Pictures.Files.Add(page.Path)
+        Next
+        ShowPlaylist()
+    End Sub
+
+    Private Sub NewGalleryMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewGalleryMenuItem.Click
+        Using dialog As New GalleryNameDialog
+            If dialog.ShowDialog(Me) = DialogResult.OK Then
+                currentGallery = New GalleryStore.Gallery With {.Name = dialog.GalleryName}
+                GalleryStore.Galleries.Add(currentGallery)
+                ShowGalleries()
+            End If
+        End Using
+    End Sub
+
+    Private Sub RenameGalleryMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RenameGalleryMenuItem.Click
+        If currentGallery Is Nothing Then Exit Sub
+        Using dialog As New GalleryNameDialog
+            dialog.GalleryName = currentGallery.Name
+            If dialog.ShowDialog(Me) = DialogResult.OK Then
+                GalleryStore.Rename(currentGallery.Name, dialog.GalleryName)
+                ShowGalleries()
+            End If
+        End Using
+    End Sub
+
+    Private Sub DeleteGalleryMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteGalleryMenuItem.Click
+        If currentGallery Is Nothing Then Exit Sub
+        GalleryStore.Remove(currentGallery.Name)
+        currentGallery = Nothing
+        ShowGalleries()
+    End Sub
+
+    Private Sub AddPictureMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddPictureMenuItem.Click
+        If currentGallery Is Nothing OrElse Pictures.Current() = "" Then Exit Sub
+        currentGallery.Pages.Add(New GalleryStore.Gallery.Page With {.Path = Pictures.Current(), .Enabled = True})
     End Sub
 
 End Class
