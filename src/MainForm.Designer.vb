@@ -42,6 +42,10 @@ Partial Class MainForm
         Me.RenameGalleryMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DeleteGalleryMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddPictureMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ImportSettingsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AlwaysOnTopMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PictureList = New System.Windows.Forms.ListBox()
         Me.PictureView = New System.Windows.Forms.PictureBox()
         Me.MainMenu.SuspendLayout()
@@ -50,18 +54,18 @@ Partial Class MainForm
         '
         'MainMenu
         '
-        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ViewMenu, Me.GalleryMenu})
+        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ViewMenu, Me.GalleryMenu, Me.HelpMenu})
         Me.MainMenu.Name = "MainMenu"
         '
         'FileMenu
         '
-        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenFolderMenuItem, Me.IncludeSubfoldersMenuItem, Me.RescanMenuItem, Me.StopMenuItem, Me.DeletePictureMenuItem, Me.ExitMenuItem})
+        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenFolderMenuItem, Me.IncludeSubfoldersMenuItem, Me.RescanMenuItem, Me.StopMenuItem, Me.DeletePictureMenuItem, Me.ImportSettingsMenuItem, Me.ExitMenuItem})
         Me.FileMenu.Name = "FileMenu"
         Me.FileMenu.Text = "&File"
         '
         'ViewMenu
         '
-        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FirstMenuItem, Me.PreviousMenuItem, Me.NextMenuItem, Me.LastMenuItem, Me.SortMenuItem, Me.ShuffleMenuItem, Me.FilterMenuItem, Me.SequentialMenuItem})
+        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FirstMenuItem, Me.PreviousMenuItem, Me.NextMenuItem, Me.LastMenuItem, Me.SortMenuItem, Me.ShuffleMenuItem, Me.FilterMenuItem, Me.SequentialMenuItem, Me.AlwaysOnTopMenuItem})
         Me.ViewMenu.Name = "ViewMenu"
         Me.ViewMenu.Text = "&View"
         '
@@ -169,6 +173,28 @@ Partial Class MainForm
         Me.AddPictureMenuItem.Name = "AddPictureMenuItem"
         Me.AddPictureMenuItem.Text = "&Add Picture"
         '
+        'ImportSettingsMenuItem
+        '
+        Me.ImportSettingsMenuItem.Name = "ImportSettingsMenuItem"
+        Me.ImportSettingsMenuItem.Text = "I&mport Settings..."
+        '
+        'AlwaysOnTopMenuItem
+        '
+        Me.AlwaysOnTopMenuItem.CheckOnClick = True
+        Me.AlwaysOnTopMenuItem.Name = "AlwaysOnTopMenuItem"
+        Me.AlwaysOnTopMenuItem.Text = "Always on &Top"
+        '
+        'HelpMenu
+        '
+        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutMenuItem})
+        Me.HelpMenu.Name = "HelpMenu"
+        Me.HelpMenu.Text = "&Help"
+        '
+        'AboutMenuItem
+        '
+        Me.AboutMenuItem.Name = "AboutMenuItem"
+        Me.AboutMenuItem.Text = "&About..."
+        '
         'PictureList
         '
         Me.PictureList.Dock = System.Windows.Forms.DockStyle.Left
@@ -226,6 +252,10 @@ Partial Class MainForm
     Friend WithEvents RenameGalleryMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DeleteGalleryMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AddPictureMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportSettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlwaysOnTopMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PictureList As System.Windows.Forms.ListBox
     Friend WithEvents PictureView As System.Windows.Forms.PictureBox
 

@@ -39,6 +39,7 @@ Public Class MainForm
             End If
             Me.TopMost = .AlwaysOnTop
             SequentialMenuItem.Checked = .Sequential
+            AlwaysOnTopMenuItem.Checked = .AlwaysOnTop
         End With
     End Sub
 
@@ -215,6 +216,29 @@ Public Class MainForm
     Private Sub AddPictureMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddPictureMenuItem.Click
         If currentGallery Is Nothing OrElse Pictures.Current() = "" Then Exit Sub
         currentGallery.Pages.Add(New GalleryStore.Gallery.Page With {.Path = Pictures.Current(), .Enabled = True})
+    End Sub
+
+    Private Sub ImportSettingsMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportSettingsMenuItem.Click
+        Using dialog As New OpenFileDialog
+            If dialog.ShowDialog(Me) = DialogResult.OK Then ImportSettings(dialog.FileName)
+        End Using
+    End Sub
+
+    ''' <summary>Imports settings from an INI file and applies them as at start.</summary>
+    Friend Sub ImportSettings(ByVal file As String)
+        Settings.LoadFromFile(file)
+        ApplySettings()
+    End Sub
+
+    Private Sub AlwaysOnTopMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AlwaysOnTopMenuItem.CheckedChanged
+        Settings.CurrentSettings.AlwaysOnTop = AlwaysOnTopMenuItem.Checked
+        Me.TopMost = AlwaysOnTopMenuItem.Checked
+    End Sub
+
+    Private Sub AboutMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
+        Using about As New AboutForm
+            about.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
