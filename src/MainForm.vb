@@ -37,8 +37,8 @@ Public Class MainForm
                 Me.Width = .Width
                 Me.Height = .Height
             End If
-            Me.TopMost = .AlwaysOnTop
             SequentialMenuItem.Checked = .Sequential
+            ' Its CheckedChanged handler keeps TopMost in step with it.
             AlwaysOnTopMenuItem.Checked = .AlwaysOnTop
         End With
     End Sub
