@@ -54,7 +54,7 @@ Partial Class MainForm
         '
         'MainMenu
         '
-        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ViewMenu, Me.GalleryMenu, Me.HelpMenu})
+        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.ViewMenu, Me.GalleryMenu, Me.GalleryComboBox, Me.HelpMenu})
         Me.MainMenu.Name = "MainMenu"
         '
         'FileMenu
@@ -143,7 +143,7 @@ Partial Class MainForm
         '
         'GalleryMenu
         '
-        Me.GalleryMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GalleryComboBox, Me.NewGalleryMenuItem, Me.RenameGalleryMenuItem, Me.DeleteGalleryMenuItem, Me.AddPictureMenuItem})
+        Me.GalleryMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewGalleryMenuItem, Me.RenameGalleryMenuItem, Me.DeleteGalleryMenuItem, Me.AddPictureMenuItem})
         Me.GalleryMenu.Name = "GalleryMenu"
         Me.GalleryMenu.Text = "&Gallery"
         '

@@ -17,6 +17,12 @@ Namespace My
             Me.MainForm = Global.Options.MainForm
         End Sub
 
+        'An exception that no handler caught is shown, and the program goes on.
+        Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Global.Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
+            MessageBox.Show(e.Exception.Message, AppUtils.GetTitle())
+            e.ExitApplication = False
+        End Sub
+
     End Class
 
 End Namespace
