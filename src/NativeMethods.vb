@@ -37,8 +37,8 @@ Friend NotInheritable Class NativeMethods
     <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)> _
     Public Class BrowseInfo
         Public Owner As IntPtr
-        Public DisplayName As IntPtr
         Public Root As IntPtr
+        Public DisplayName As IntPtr
         Public Title As String
         Public Flags As Integer
         ''' <summary>

@@ -99,6 +99,7 @@ Public Class Playlist
 
         Folders.Clear()
         Files.Clear()
+        isShuffled = False
 
         'Fetch all path again
         For Each folder In previousFolders
@@ -115,6 +116,7 @@ Public Class Playlist
     ''' <param name="recursive">True, to include subdirectories.</param>
     Public Sub AddFolder(ByVal path As String, ByVal recursive As Boolean)
         IsScanning = True
+        Dim isNested As Boolean = path.StartsWith(StringTable.DecodedString85())
 
         'Only top-level folders are added to the list
         If (path.StartsWith(StringTable.DecodedString85()) = False) Then
@@ -133,14 +135,15 @@ Public Class Playlist
             Try
                 Dim foundFiles As String() = SysIO.Directory.GetFiles(path, StringTable.DecodedString87(), SysIO.SearchOption.TopDirectoryOnly)
                 For Each selectedFile As String In foundFiles
-                    ' Substring test against the whole normalized extension list built in the
-                    ' constructor.
-                    If extensionList.Contains(SysIO.Path.GetExtension(selectedFile)) Then
+                    ' The extension with the separator after it must stand whole in the list built
+                    ' in the constructor, ignoring case; a file without an extension never matches.
+                    If SysIO.Path.GetExtension(selectedFile) <> StringTable.DecodedString10() AndAlso extensionList.ToUpper.Contains(SysIO.Path.GetExtension(selectedFile).ToUpper & StringTable.DecodedString86()) Then
                         If (MatchesFilter(selectedFile) = True) Then
                             Me.AddFile(selectedFile)
                         End If
                     End If
                     If (My.Forms.MainForm.StopRequested = True) Then
+                        IsScanning = False
                         Exit Sub
                     End If
                 Next
@@ -160,16 +163,16 @@ Public Class Playlist
                         ' kept for Rescan.
                         Me.AddFolder(StringTable.DecodedString85() & DirName, recursive)
                         If (My.Forms.MainForm.StopRequested = True) Then
+                            IsScanning = False
                             Exit Sub
                         End If
                     Next
                 End If
             Catch ex As Sys.Exception
             End Try
-
-            If (path.StartsWith(StringTable.DecodedString85()) = False) Then
-                IsScanning = False
-            End If
+        End If
+        If (isNested = False) Then
+            IsScanning = False
         End If
 
 
@@ -196,8 +199,9 @@ Public Class Playlist
 
                 For Each part As String In filterParts
                     ' Case-insensitive match against the full path, folder names included; any
-                    ' single part is enough, e.g. "beach,sun" accepts "C:\Pics\SUNSET.jpg".
-                    If (file.ToUpper.Contains(part.ToUpper) = True) Then
+                    ' single part is enough, e.g. "beach, sun" accepts "C:\Pics\SUNSET.jpg". Spaces
+                    ' around a part are ignored, and an empty part matches nothing.
+                    If (part.Trim <> StringTable.DecodedString10() AndAlso file.ToUpper.Contains(part.Trim.ToUpper) = True) Then
                         Return True
                     End If
                 Next
@@ -224,6 +228,7 @@ Public Class Playlist
     ''' <summary>Clean the browser.</summary>
     Public Sub Clear()
         Files.Clear()
+        isShuffled = False
         CurrentIndex = -1
     End Sub
 
@@ -381,7 +386,7 @@ Public Class Playlist
             rng = New Sys.Random(CInt(DateTime.Now.Ticks Mod 2147483647))
             Dim swapIndex As Integer
             For i As Integer = 0 To Files.Count - 1
-                swapIndex = rng.Next(0, Files.Count)
+                swapIndex = rng.Next(i, Files.Count)
                 Dim item As String = Files.Item(swapIndex)
                 Files.Item(swapIndex) = Files.Item(i)
                 Files.Item(i) = item

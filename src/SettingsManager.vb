@@ -132,6 +132,7 @@ Public Class SettingsManager
                 .Fullscreen = ReadValue(StringTable.DecodedString134(), DefaultSettings.Fullscreen, True)
                 .PlaySounds = ReadValue(StringTable.DecodedString135(), DefaultSettings.PlaySounds, True)
                 .MaxRecentItems = ReadValue(StringTable.DecodedString137(), DefaultSettings.MaxRecentItems, False)
+                .LaunchMinimized = ReadValue("LaunchMinimized", DefaultSettings.LaunchMinimized, True)
                 .AlwaysOnTop = ReadValue("AlwaysOnTop", DefaultSettings.AlwaysOnTop, True)
                 .Sequential = ReadValue("Sequential", DefaultSettings.Sequential, True)
 
@@ -169,6 +170,7 @@ Public Class SettingsManager
                 Dim fullscreenValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), StringTable.DecodedString134(), StringTable.DecodedString10(), False)
                 Dim soundsValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), StringTable.DecodedString135(), StringTable.DecodedString10(), False)
                 Dim recentValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), StringTable.DecodedString137(), StringTable.DecodedString10(), False)
+                Dim launchMinimizedValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), "LaunchMinimized", StringTable.DecodedString10(), False)
                 Dim alwaysOnTopValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), "AlwaysOnTop", StringTable.DecodedString10(), False)
                 Dim sequentialValue As String = IniFile.ReadValue(path, StringTable.DecodedString136(), "Sequential", StringTable.DecodedString10(), False)
 
@@ -234,6 +236,9 @@ Public Class SettingsManager
                 If recentValue <> StringTable.DecodedString10() Then
                     .MaxRecentItems = recentValue
                 End If
+                If launchMinimizedValue <> StringTable.DecodedString10() Then
+                    .LaunchMinimized = launchMinimizedValue
+                End If
                 If alwaysOnTopValue <> StringTable.DecodedString10() Then
                     .AlwaysOnTop = alwaysOnTopValue
                 End If
@@ -255,10 +260,10 @@ Public Class SettingsManager
         End If
         If My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder <> StringTable.DecodedString10() Then
             If Not My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder.EndsWith(StringTable.DecodedString118()) Then
-                ' Appends DecodedString118 only when the path does not already end with it and it
-                ' occurs at least twice, because LastIndexOf differs from IndexOf only then. A
-                ' path with zero or one occurrence is left as it is.
-                If My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder.LastIndexOf(StringTable.DecodedString118()) <> My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder.IndexOf(StringTable.DecodedString118()) Then
+                ' Appends DecodedString118 when the path does not already end with it and holds it
+                ' at least once, as a folder directly under a drive or the root does. A path
+                ' without it is left as it is.
+                If My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder.LastIndexOf(StringTable.DecodedString118()) <> -1 Then
                     My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder = My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder & StringTable.DecodedString118()
                 End If
             End If
@@ -318,6 +323,7 @@ Public Class SettingsManager
             WriteValue(StringTable.DecodedString134(), CurrentSettings.Fullscreen, DefaultSettings.Fullscreen)
             WriteValue(StringTable.DecodedString135(), CurrentSettings.PlaySounds, DefaultSettings.PlaySounds)
             WriteValue(StringTable.DecodedString137(), CurrentSettings.MaxRecentItems, DefaultSettings.MaxRecentItems)
+            WriteValue("LaunchMinimized", CurrentSettings.LaunchMinimized, DefaultSettings.LaunchMinimized)
             WriteValue("AlwaysOnTop", CurrentSettings.AlwaysOnTop, DefaultSettings.AlwaysOnTop)
             WriteValue("Sequential", CurrentSettings.Sequential, DefaultSettings.Sequential)
 
@@ -420,10 +426,9 @@ Public Class SettingsManager
         If settingsXml Is Nothing Then Exit Sub
         If IO.File.Exists(GetSettingsFolder() & StringTable.DecodedString149()) Then
             Dim savedXml As XElement = XElement.Load(GetSettingsFolder() & StringTable.DecodedString149())
-            ' XElement.Value joins the text of all descendants in document order, so this compares
-            ' values only and ignores element names. When the text matches, the file is not
+            ' Compares names and values of all elements. When they match, the file is not
             ' rewritten.
-            If settingsXml.Value = savedXml.Value Then
+            If XNode.DeepEquals(settingsXml, savedXml) Then
                 Exit Sub
             End If
         End If

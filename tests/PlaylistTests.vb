@@ -1,10 +1,10 @@
 Public Class PlaylistTests
 
-    ''' <summary>A folder with a.png, b.jpg, notes.txt and sub/c.gif.</summary>
+    ''' <summary>A folder with a.png, b.jpg, d.JPG, notes.txt and sub/c.gif.</summary>
     Private Shared Function PictureFolder() As String
         Dim folder As String = NewFolder()
         Directory.CreateDirectory(Path.Combine(folder, "sub"))
-        For Each name As String In {"a.png", "b.jpg", "notes.txt", Path.Combine("sub", "c.gif")}
+        For Each name As String In {"a.png", "b.jpg", "d.JPG", "notes.txt", Path.Combine("sub", "c.gif")}
             File.WriteAllText(Path.Combine(folder, name), name)
         Next
         Return folder
@@ -26,10 +26,10 @@ Public Class PlaylistTests
     Public Sub RecursiveFolderListsOnlyPicturesAndStepsAround()
         Dim list As Playlist = LoadedPlaylist()
         list.AddFolder(PictureFolder(), True)
-        Assert.Equal({"a.png", "b.jpg", "c.gif"}, Names(list).OrderBy(Function(n) n).ToArray())
+        Assert.Equal({"a.png", "b.jpg", "c.gif", "d.JPG"}, Names(list).OrderBy(Function(n) n).ToArray())
 
         list.Move(Playlist.Advance.First)
-        Assert.Equal(list.Files(2), list.Move(Playlist.Advance.Previous))
+        Assert.Equal(list.Files(3), list.Move(Playlist.Advance.Previous))
         Assert.Equal(list.Files(0), list.Move(Playlist.Advance.Next))
     End Sub
 
@@ -39,6 +39,20 @@ Public Class PlaylistTests
         list.Filter = "SUB,b.j"
         list.AddFolder(PictureFolder(), True)
         Assert.Equal({"b.jpg", "c.gif"}, Names(list).OrderBy(Function(n) n).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ScanningEndsWhenStoppedOrTheFolderIsMissing()
+        Dim form As MainForm = FreshMainForm()
+        form.Pictures.AddFolder(Path.Combine(NewFolder(), "missing"), True)
+        Assert.False(form.Pictures.IsScanning)
+
+        ' Runs at the scan's first pause between subfolders, as a click on Stop would; BeginInvoke
+        ' needs the window's handle.
+        Assert.NotEqual(IntPtr.Zero, form.Handle)
+        form.BeginInvoke(New Action(Sub() form.StopRequested = True))
+        form.Pictures.AddFolder(PictureFolder(), True)
+        Assert.False(form.Pictures.IsScanning)
     End Sub
 
     <Fact>
@@ -77,7 +91,7 @@ Public Class PlaylistTests
         list.Rescan()
 
         Assert.Equal(folder, list.Folders.Single().Path)
-        Assert.Equal(4, list.Count())
+        Assert.Equal(5, list.Count())
         Assert.Equal(-1, list.CurrentIndex)
     End Sub
 

@@ -4,20 +4,30 @@ Public Class SettingsTests
     Public Sub SavedSettingsComeBackOnLoad()
         Dim form As MainForm = FreshMainForm()
         form.Settings.Load()
-        form.Left = 40
+        form.Left = 41
+        form.Top = 0
         With form.Settings.CurrentSettings
+            .PicturesFolder = Path.DirectorySeparatorChar & "pictures"
             .IntervalSeconds = 10
+            .LaunchMinimized = True
             .AlwaysOnTop = True
             .Sequential = False
         End With
+        form.Settings.Save()
+        ' Joined, the saved values read as before: "41" "0" and "4" "10".
+        form.Left = 4
+        form.Top = 10
         form.Settings.Save()
 
         form.Left = 0
         form.Settings = New SettingsManager()
         form.Settings.Load()
         With form.Settings.CurrentSettings
-            Assert.Equal(40, .Left)
+            Assert.Equal(4, .Left)
+            Assert.Equal(10, .Top)
+            Assert.Equal(Path.DirectorySeparatorChar & "pictures" & Path.DirectorySeparatorChar, .PicturesFolder)
             Assert.Equal(10, .IntervalSeconds)
+            Assert.True(.LaunchMinimized)
             Assert.True(.AlwaysOnTop)
             Assert.False(.Sequential)
         End With
@@ -36,12 +46,13 @@ Public Class SettingsTests
             "[Other]", "DecodedString131=20",
             "[decodedstring136]", ";DecodedString137=9",
             " decodedstring121 = 40 ", "DecodedString59=%PICTURE_ROOT%/holiday/",
-            "AlwaysOnTop=True"))
+            "AlwaysOnTop=True", "LaunchMinimized=True"))
 
         With form.Settings.CurrentSettings
             Assert.Equal(40, .Left)
             Assert.Equal("/pictures/holiday/", .PicturesFolder)
             Assert.True(.AlwaysOnTop)
+            Assert.True(.LaunchMinimized)
             Assert.Equal(7, .IntervalSeconds)
             Assert.Equal(4, .MaxRecentItems)
         End With
