@@ -119,14 +119,14 @@ Public Class Playlist
         Dim isNested As Boolean = path.StartsWith(StringTable.DecodedString85())
 
         'Only top-level folders are added to the list
-        If (path.StartsWith(StringTable.DecodedString85()) = False) Then
+        If (isNested = False) Then
             Dim source As New FolderSource
             source.Path = path
             source.Recursive = recursive
             Folders.Add(source)
         End If
         ' Strip the recursion marker before touching the file system.
-        If (path.StartsWith(StringTable.DecodedString85()) = True) Then
+        If (isNested = True) Then
             path = path.Substring(1)
         End If
 
@@ -137,7 +137,8 @@ Public Class Playlist
                 For Each selectedFile As String In foundFiles
                     ' The extension with the separator after it must stand whole in the list built
                     ' in the constructor, ignoring case; a file without an extension never matches.
-                    If SysIO.Path.GetExtension(selectedFile) <> StringTable.DecodedString10() AndAlso extensionList.ToUpper.Contains(SysIO.Path.GetExtension(selectedFile).ToUpper & StringTable.DecodedString86()) Then
+                    Dim extension As String = SysIO.Path.GetExtension(selectedFile)
+                    If extension <> StringTable.DecodedString10() AndAlso extensionList.IndexOf(extension & StringTable.DecodedString86(), StringComparison.OrdinalIgnoreCase) >= 0 Then
                         If (MatchesFilter(selectedFile) = True) Then
                             Me.AddFile(selectedFile)
                         End If
@@ -189,19 +190,19 @@ Public Class Playlist
                 Return True
             Else
 
-                ' The split parts are cached and rebuilt only when Filter changes, not for every
-                ' file.
+                ' The split parts are cached, without the spaces around them, and rebuilt only when
+                ' Filter changes, not for every file.
                 If (lastFilter <> Filter) Then
                     lastFilter = Filter
                     filterParts = Nothing
-                    filterParts = lastFilter.Split(New Char() {","c})
+                    filterParts = Array.ConvertAll(lastFilter.Split(New Char() {","c}), Function(part) part.Trim)
                 End If
 
                 For Each part As String In filterParts
                     ' Case-insensitive match against the full path, folder names included; any
-                    ' single part is enough, e.g. "beach, sun" accepts "C:\Pics\SUNSET.jpg". Spaces
-                    ' around a part are ignored, and an empty part matches nothing.
-                    If (part.Trim <> StringTable.DecodedString10() AndAlso file.ToUpper.Contains(part.Trim.ToUpper) = True) Then
+                    ' single part is enough, e.g. "beach, sun" accepts "C:\Pics\SUNSET.jpg". An empty
+                    ' part matches nothing.
+                    If (part <> StringTable.DecodedString10() AndAlso file.ToUpper.Contains(part.ToUpper) = True) Then
                         Return True
                     End If
                 Next

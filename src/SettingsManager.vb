@@ -263,7 +263,7 @@ Public Class SettingsManager
                 ' Appends DecodedString118 when the path does not already end with it and holds it
                 ' at least once, as a folder directly under a drive or the root does. A path
                 ' without it is left as it is.
-                If My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder.LastIndexOf(StringTable.DecodedString118()) <> -1 Then
+                If My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder.Contains(StringTable.DecodedString118()) Then
                     My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder = My.Forms.MainForm.Settings.CurrentSettings.PicturesFolder & StringTable.DecodedString118()
                 End If
             End If
