@@ -1,5 +1,3 @@
-Imports SysIO = System.IO
-Imports Sys = System
 Imports StringDecoding
 
 ''' <summary>
@@ -53,9 +51,9 @@ Public Class Playlist
         IsScanning = False
         extensionList = StringTable.DecodedString10()
         lastAdvance = Advance.Next
-        ' Mod 2147483647 keeps the tick count within Integer range so CInt cannot overflow; e.g.
+        ' Mod Integer.MaxValue keeps the tick count within Integer range so CInt cannot overflow; e.g.
         ' 2147483650 ticks gives seed 3.
-        rng = New Sys.Random(CInt(DateTime.Now.Ticks Mod 2147483647))
+        rng = New Random(CInt(DateTime.Now.Ticks Mod Integer.MaxValue))
         isShuffled = False
 
         extensionList = Configuration.ConfigurationManager.AppSettings(StringTable.DecodedString79())
@@ -130,14 +128,14 @@ Public Class Playlist
             path = path.Substring(1)
         End If
 
-        If (SysIO.Directory.Exists(path) = True AndAlso My.Forms.MainForm.StopRequested = False) Then
+        If (IO.Directory.Exists(path) = True AndAlso My.Forms.MainForm.StopRequested = False) Then
 
             Try
-                Dim foundFiles As String() = SysIO.Directory.GetFiles(path, StringTable.DecodedString87(), SysIO.SearchOption.TopDirectoryOnly)
+                Dim foundFiles As String() = IO.Directory.GetFiles(path, StringTable.DecodedString87(), IO.SearchOption.TopDirectoryOnly)
                 For Each selectedFile As String In foundFiles
                     ' The extension with the separator after it must stand whole in the list built
                     ' in the constructor, ignoring case; a file without an extension never matches.
-                    Dim extension As String = SysIO.Path.GetExtension(selectedFile)
+                    Dim extension As String = IO.Path.GetExtension(selectedFile)
                     If extension <> StringTable.DecodedString10() AndAlso extensionList.IndexOf(extension & StringTable.DecodedString86(), StringComparison.OrdinalIgnoreCase) >= 0 Then
                         If (MatchesFilter(selectedFile) = True) Then
                             Me.AddFile(selectedFile)
@@ -148,17 +146,17 @@ Public Class Playlist
                         Exit Sub
                     End If
                 Next
-            Catch ex As Sys.Exception
+            Catch ex As Exception
             End Try
 
             'Get subfolders
             Try
                 If recursive = True Then
-                    Dim dirs As String() = SysIO.Directory.GetDirectories(path, StringTable.DecodedString87(), SysIO.SearchOption.TopDirectoryOnly)
+                    Dim dirs As String() = IO.Directory.GetDirectories(path, StringTable.DecodedString87(), IO.SearchOption.TopDirectoryOnly)
                     For Each DirName As String In dirs
                         ' Pumps pending window messages between subfolders so the UI stays
                         ' responsive and a stop set from the UI is seen at the check below.
-                        sys.Windows.Forms.Application.DoEvents()
+                        Application.DoEvents()
                         ' The DecodedString85 prefix marks a recursive call, so the subfolder is
                         ' scanned but not stored in Folders; only the folders the user picked are
                         ' kept for Rescan.
@@ -169,7 +167,7 @@ Public Class Playlist
                         End If
                     Next
                 End If
-            Catch ex As Sys.Exception
+            Catch ex As Exception
             End Try
         End If
         If (isNested = False) Then
@@ -194,7 +192,6 @@ Public Class Playlist
                 ' Filter changes, not for every file.
                 If (lastFilter <> Filter) Then
                     lastFilter = Filter
-                    filterParts = Nothing
                     filterParts = Array.ConvertAll(lastFilter.Split(New Char() {","c}), Function(part) part.Trim)
                 End If
 
@@ -209,7 +206,7 @@ Public Class Playlist
                 Return False
             End If
 
-        Catch ex As Sys.Exception
+        Catch ex As Exception
             Return False
         End Try
     End Function
@@ -321,7 +318,7 @@ Public Class Playlist
         ' is shown and DecodedString10 returned.
         Try
             result = Files.Item(CurrentIndex)
-        Catch ex As Sys.Exception
+        Catch ex As Exception
             MsgBox(ex.Message)
         End Try
         Return result
@@ -384,7 +381,7 @@ Public Class Playlist
     Public Sub Shuffle()
         If (Files.Count = 0) = False Then
             ' Reseeded on every call from the clock, so each shuffle differs.
-            rng = New Sys.Random(CInt(DateTime.Now.Ticks Mod 2147483647))
+            rng = New Random(CInt(DateTime.Now.Ticks Mod Integer.MaxValue))
             Dim swapIndex As Integer
             For i As Integer = 0 To Files.Count - 1
                 swapIndex = rng.Next(i, Files.Count)
@@ -399,6 +396,6 @@ Public Class Playlist
             isShuffled = True
         End If
     End Sub
-    Private rng As Sys.Random
+    Private rng As Random
     Private isShuffled As Boolean
 End Class
