@@ -274,7 +274,7 @@ Public Class SettingsManager
         End If
         ' Accepts 0 through 60 inclusive; anything outside resets to the default interval, 3 after
         ' ApplyDefaults has run.
-        If (Val(My.Forms.MainForm.Settings.CurrentSettings.IntervalSeconds) < 0) Or (Val(My.Forms.MainForm.Settings.CurrentSettings.IntervalSeconds) > 60) Then
+        If (My.Forms.MainForm.Settings.CurrentSettings.IntervalSeconds < 0) Or (My.Forms.MainForm.Settings.CurrentSettings.IntervalSeconds > 60) Then
             My.Forms.MainForm.Settings.CurrentSettings.IntervalSeconds = My.Forms.MainForm.Settings.DefaultSettings.IntervalSeconds
         End If
     End Sub
