@@ -12,24 +12,24 @@ Public Class PathComparer
     ''' </summary>
     Public Function Compare(ByVal x As String, ByVal y As String) As Integer Implements System.Collections.Generic.IComparer(Of String).Compare
 
-        Dim s1U As String = x.ToUpper
-        Dim s2U As String = y.ToUpper
+        Dim upperX As String = x.ToUpper
+        Dim upperY As String = y.ToUpper
 
         'get path location
-        Dim pntr As Integer = s1U.LastIndexOf(Path.DirectorySeparatorChar)
-        Dim pntr1 As Integer = s2U.LastIndexOf(Path.DirectorySeparatorChar)
+        Dim separatorX As Integer = upperX.LastIndexOf(Path.DirectorySeparatorChar)
+        Dim separatorY As Integer = upperY.LastIndexOf(Path.DirectorySeparatorChar)
 
-        Dim z1 As String = s1U.Substring(0, pntr + 1)
-        Dim z2 As String = s2U.Substring(0, pntr1 + 1)
+        Dim folderX As String = upperX.Substring(0, separatorX + 1)
+        Dim folderY As String = upperY.Substring(0, separatorY + 1)
 
         'now we got location, now we can compare whether they are inthe same location or not
-        If z1 <> z2 Then
-            If z1.Contains(z2) Then Return 1
-            If z2.Contains(z1) Then Return -1
+        If folderX <> folderY Then
+            If folderX.Contains(folderY) Then Return 1
+            If folderY.Contains(folderX) Then Return -1
         End If
 
         'now they are either in same location or no relation 
-        Return s1U.CompareTo(s2U)
+        Return upperX.CompareTo(upperY)
 
     End Function
 End Class
