@@ -51,8 +51,8 @@ Public Class Playlist
         IsScanning = False
         extensionList = StringTable.DecodedString10()
         lastAdvance = Advance.Next
-        ' Mod Integer.MaxValue keeps the tick count within Integer range so CInt cannot overflow; e.g.
-        ' 2147483650 ticks gives seed 3.
+        ' Mod Integer.MaxValue keeps the tick count within Integer range so CInt cannot overflow;
+        ' e.g. 2147483650 ticks gives seed 3.
         rng = New Random(CInt(DateTime.Now.Ticks Mod Integer.MaxValue))
         isShuffled = False
 
@@ -197,8 +197,8 @@ Public Class Playlist
 
                 For Each part As String In filterParts
                     ' Case-insensitive match against the full path, folder names included; any
-                    ' single part is enough, e.g. "beach, sun" accepts "C:\Pics\SUNSET.jpg". An empty
-                    ' part matches nothing.
+                    ' single part is enough, e.g. "beach, sun" accepts "C:\Pics\SUNSET.jpg". An
+                    ' empty part matches nothing.
                     If (part <> StringTable.DecodedString10() AndAlso file.ToUpper.Contains(part.ToUpper) = True) Then
                         Return True
                     End If
